@@ -245,7 +245,7 @@ Public Class Form1
                 Next
             End Using
 
-            SaveSetting("Prendario", "Keys", "User", cUser)
+            SaveSetting("Prendario", "Keys", "user", cUser)
             Dim _f As New principal
             _f.Show()
             _f.txt_busca_cliente.Focus()
@@ -292,7 +292,7 @@ Public Class Form1
     End Sub
 
     Private Sub usuario()
-        SaveSetting("Prendario", "Keys", "User", Environment.UserName.ToUpper)
+        SaveSetting("Prendario", "Keys", "user", Environment.UserName.ToUpper)
 
 
         Dim _f As New principal
