@@ -182,23 +182,15 @@ Public Class PrincipalTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub Boton_de_cliente_nuevo_corre_pren_clientes()
+    <Theory>
+    <InlineData("KryptonButton1", "pren_clientes [add]")>
+    <InlineData("KryptonButton2", "init_caja [DOTABOVEDA]")>
+    Public Sub Botones_de_cliente_nuevo_y_de_dotacion_corren_su_programa(boton As String, corrida As String)
         Using f As principal = Abre()
-            CType(f.Controls.Find("KryptonButton1", True)(0), Button).PerformClick()
+            CType(f.Controls.Find(boton, True)(0), Button).PerformClick()
             Assert.False(f.Enabled)
             Assert.True(Espera(Function() Corridas().Length > 0))
-            Assert.Equal({"pren_clientes [add]"}, Corridas())
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub Boton_de_dotacion_corre_init_caja()
-        Using f As principal = Abre()
-            CType(f.Controls.Find("KryptonButton2", True)(0), Button).PerformClick()
-            Assert.False(f.Enabled)
-            Assert.True(Espera(Function() Corridas().Length > 0))
-            Assert.Equal({"init_caja [DOTABOVEDA]"}, Corridas())
+            Assert.Equal({corrida}, Corridas())
         End Using
     End Sub
 
