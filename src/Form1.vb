@@ -9,7 +9,7 @@ Imports Npgsql
 Public Class Form1
 
     Private cUser As String
-    Private Declare Function ExitWindowsEx Lib "user32" (ByVal uFlags As Long, ByVal dwReserved As Long) As Long
+    Private Declare Function ExitWindowsEx Lib "user32" (ByVal uFlags As Integer, ByVal dwReserved As Integer) As Integer
 
 
     Private Function licencia()

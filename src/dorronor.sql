@@ -34,14 +34,15 @@ create table chistorico_cliente (
 
 create table chistorico_cliente_liq (like chistorico_cliente including defaults);
 
--- Items on sale and sold.
+-- Items on sale and sold, with their sale price (new prices come from the intranet).
 create table h_prendas_nv (
     numero text,
     familia text,
     descripcion text,
     n_estatus text,
     fecha_mov date default current_date,
-    usuario text
+    usuario text,
+    precio numeric(18,2)
 );
 
 -- Copies the contract of another branch under a new number of this database and returns

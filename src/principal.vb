@@ -125,6 +125,7 @@ Public Class principal
 
         If sender.tag.ToString.Contains("close.exe") Then End
         PP.StartInfo.FileName = sender.tag
+        PP.StartInfo.Arguments = ""
         PP.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 
         PP.Start()
@@ -371,7 +372,7 @@ Public Class principal
         If pSucursal <> suc Then
             If MsgBox("Este Contrato Pertencece a otra sucursal, desea importarlo?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 cont = importaContrato(suc, cont)
-                MsgBox(String.Format("Su nuevo contrato es: {0}-{1}", pSucursal, Hex(cont)))
+                If cont <> 0 Then MsgBox(String.Format("Su nuevo contrato es: {0}-{1}", pSucursal, Hex(cont)))
             Else
                 Exit Sub
             End If
@@ -397,15 +398,17 @@ Public Class principal
 
     Private Function importaContrato(sucursal As String, contrato As Integer) As Integer
         Dim RSLT As Object
-        Dim DB As New NpgsqlConnection(conexion.driver)
-        Dim pSQL As String = "select realiza_traspaso(@sucursal,@contrato)"
-        Dim cmd As New NpgsqlCommand(pSQL, DB)
+        Using DB As New NpgsqlConnection(conexion.driver)
+            Dim pSQL As String = "select realiza_traspaso(@sucursal,@contrato)"
+            Using cmd As New NpgsqlCommand(pSQL, DB)
 
-        cmd.Parameters.AddWithValue("@sucursal", sucursal)
-        cmd.Parameters.AddWithValue("@contrato", contrato)
-        DB.Open()
-        RSLT = cmd.ExecuteScalar
-        DB.Close()
+                cmd.Parameters.AddWithValue("@sucursal", sucursal)
+                cmd.Parameters.AddWithValue("@contrato", contrato)
+                DB.Open()
+                RSLT = cmd.ExecuteScalar
+                DB.Close()
+            End Using
+        End Using
         Return CInt(RSLT)
     End Function
 
@@ -561,6 +564,15 @@ Public Class principal
         jsonPreciosResponse = JsonConvert.DeserializeObject(Of List(Of PreciosNuevos))(jsonPreciosResponseString)
 
         For Each precio As PreciosNuevos In jsonPreciosResponse
+            Using DB As New NpgsqlConnection(conexion.driver)
+                Using cmd As New NpgsqlCommand("update h_prendas_nv set precio = @precio where numero = @prenda", DB)
+                    cmd.Parameters.AddWithValue("@precio", precio.newprice)
+                    cmd.Parameters.AddWithValue("@prenda", precio.prenda)
+                    DB.Open()
+                    cmd.ExecuteNonQuery()
+                    DB.Close()
+                End Using
+            End Using
             Dim wsurlDEL As String = "http://intranet.example/class/PreciosNuevos/REMOVE/"
             Dim jsonPreciosDELResponseString As String = clsUniversal.WebRequestStringWithURL(wsurlDEL, "{""prenda"":""" & precio.prenda & """,""sucursal"":""" & GetSetting("Prendario", "keys", "sucursal", "") & """}")
             clsUniversal.PrintConsole(jsonPreciosDELResponseString & "->OK", clsUniversal.typeOfLog.N)

@@ -38,7 +38,8 @@ Public Class ConsolaTests
     End Sub
 
     <Fact>
-    Public Sub La_sincronizacion_guarda_metales_y_quita_los_precios_nuevos_de_la_sucursal()
+    Public Sub La_sincronizacion_guarda_metales_y_aplica_y_quita_los_precios_nuevos_de_la_sucursal()
+        Sql("insert into h_prendas_nv (numero, precio) values ('P1', 1), ('P2', 1), ('P3', 1)")
         Using f As principal = Abre()
             Dispara(f.sincro, "OnTick", EventArgs.Empty)
             Assert.Equal(100000.0, CDbl(GetSetting("Prendario", "keys", "XAU")))
@@ -50,6 +51,10 @@ Public Class ConsolaTests
             Assert.Empty(Lineas("E"))
             Assert.DoesNotContain("SUC01", File.ReadAllText(Path.Combine(datos, "nuevos.json")))
             Assert.Contains("P2", File.ReadAllText(Path.Combine(datos, "nuevos.json")))
+            Using cn As New Npgsql.NpgsqlConnection(conexion.driver), cm As New Npgsql.NpgsqlCommand("select string_agg(numero || '=' || precio, ' ' order by numero) from h_prendas_nv", cn)
+                cn.Open()
+                Assert.Equal("P1=10.00 P2=1.00 P3=30.00", cm.ExecuteScalar())
+            End Using
         End Using
     End Sub
 

@@ -100,7 +100,7 @@ Public Class PrincipalTests
     Public Sub Contrato_de_otra_sucursal_que_no_existe_no_se_encuentra()
         Using f As principal = Abre(), d As New Dialogos("SUC02FF", "Yes", "", "")
             Tecla(f, ChrW(27))
-            Assert.Equal("contrato no encontrato", d.Mensajes.Last())
+            Assert.Equal({"contrato", "Este Contrato Pertencece a otra sucursal, desea importarlo?", "contrato no encontrato"}, d.Mensajes)
             Assert.True(f.Enabled)
             Assert.Empty(Corridas())
         End Using
