@@ -12,12 +12,12 @@ Public Class principal
     Dim f As New Form
 
     Private Sub carga_home()
-        Dim PP As String = My.Computer.FileSystem.CombinePath(Application.StartupPath, "opt")
+        Dim pRUTA As String = My.Computer.FileSystem.CombinePath(Application.StartupPath, "opt")
 
-        If Not IO.Directory.Exists(PP) Then IO.Directory.CreateDirectory(PP)
+        If Not IO.Directory.Exists(pRUTA) Then IO.Directory.CreateDirectory(pRUTA)
 
         For Each foundFile As String In My.Computer.FileSystem.GetFiles(
-                               PP,
+                               pRUTA,
                                FileIO.SearchOption.SearchTopLevelOnly,
                                "*.CMD")
 
@@ -136,7 +136,7 @@ Public Class principal
     End Sub
 
     Private Sub txt_busca_cliente_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_busca_cliente.KeyPress
-        Dim pRTING As String
+        Dim pContrato As String
         Dim pCodigo As String
         Dim pNumero As Integer
 
@@ -147,15 +147,15 @@ Public Class principal
             ContextMenuStrip1.Show(main_text, New Point(xx, yy))
         ElseIf e.KeyChar = Chr(27) Then
             e.Handled = False
-            pRTING = InputBox("contrato", , txt_busca_cliente.Text)
+            pContrato = InputBox("contrato", , txt_busca_cliente.Text)
 
-            If pRTING.Length < 6 Then
+            If pContrato.Length < 6 Then
                 Exit Sub
             End If
-            pCodigo = pRTING.Substring(0, 5)
-            pRTING = pRTING.Substring(5, pRTING.Length - 5)
+            pCodigo = pContrato.Substring(0, 5)
+            pContrato = pContrato.Substring(5, pContrato.Length - 5)
 
-            pNumero = Val("&h" & pRTING)
+            pNumero = Val("&h" & pContrato)
             abre_kardex(pNumero, pCodigo)
         End If
 
