@@ -9,7 +9,7 @@ Public Class principal
     Dim ben As String = "ND"
     Dim cot As String = "ND"
     Dim client As String = "ND"
-    Dim f As New Form
+    Dim frm_consola As New Form
 
     Private Sub carga_home()
         Dim pRUTA As String = My.Computer.FileSystem.CombinePath(Application.StartupPath, "opt")
@@ -45,9 +45,9 @@ Public Class principal
     End Sub
 
     Private Sub principal_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        RemoveHandler f.FormClosing, AddressOf closeConsole
-        f.Close()
-        f.Dispose()
+        RemoveHandler frm_consola.FormClosing, AddressOf closeConsole
+        frm_consola.Close()
+        frm_consola.Dispose()
     End Sub
     Private Sub principal_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
@@ -61,16 +61,16 @@ Public Class principal
         clsUniversal.Consola = New RichTextBox
         clsUniversal.Consola.Visible = True
         clsUniversal.Consola.Dock = DockStyle.Fill
-        f.Controls.Add(clsUniversal.Consola)
+        frm_consola.Controls.Add(clsUniversal.Consola)
 
-        AddHandler f.FormClosing, AddressOf closeConsole
+        AddHandler frm_consola.FormClosing, AddressOf closeConsole
 
-        AddHandler f.SizeChanged, AddressOf f_SizeChanged
+        AddHandler frm_consola.SizeChanged, AddressOf frm_consola_SizeChanged
     End Sub
 
     Private Sub closeConsole(sender As Object, e As FormClosingEventArgs)
         e.Cancel = True
-        f.Hide()
+        frm_consola.Hide()
     End Sub
 
     Private Sub CAJA_START()
@@ -636,10 +636,10 @@ Public Class principal
     End Class
 
     Private Sub PictureBox1_DoubleClick(sender As Object, e As EventArgs) Handles PictureBox1.DoubleClick
-        f.Show()
+        frm_consola.Show()
     End Sub
 
-    Private Sub f_SizeChanged(sender As Object, e As EventArgs)
+    Private Sub frm_consola_SizeChanged(sender As Object, e As EventArgs)
         If sincro.Enabled Then
             sincro.Enabled = False
         Else
