@@ -140,12 +140,12 @@ Public Class principal
         Dim pCodigo As String
         Dim pNumero As Integer
 
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             e.Handled = False
             xx = txt_busca_cliente.Left
             yy = txt_busca_cliente.Top + txt_busca_cliente.Height
             ContextMenuStrip1.Show(main_text, New Point(xx, yy))
-        ElseIf e.KeyChar = Chr(27) Then
+        ElseIf e.KeyChar = ChrW(Keys.Escape) Then
             e.Handled = False
             pContrato = InputBox("contrato", , txt_busca_cliente.Text)
 

@@ -53,7 +53,7 @@ Public Class PrincipalTests
     <Fact>
     Public Sub Enter_y_clic_derecho_abren_el_menu_del_cliente()
         Using f As principal = Abre()
-            Tecla(f, ChrW(13))
+            Tecla(f, ChrW(Keys.Enter))
             Assert.True(f.ContextMenuStrip1.Visible)
             f.ContextMenuStrip1.Close()
             Dim celda As Drawing.Rectangle = f.GRID_CLIENTES.GetCellDisplayRectangle(1, 1, False)
@@ -66,7 +66,7 @@ Public Class PrincipalTests
     <Fact>
     Public Sub Contrato_por_codigo_de_esta_sucursal_abre_su_kardex()
         Using f As principal = Abre(), d As New Dialogos("SUC011A")
-            Tecla(f, ChrW(27))
+            Tecla(f, ChrW(Keys.Escape))
             Assert.Equal({"contrato"}, d.Mensajes)
             Assert.True(Espera(Function() Corridas().Length > 0))
             Assert.Equal({"pren_cont [kardex] [26]"}, Corridas())
@@ -77,7 +77,7 @@ Public Class PrincipalTests
     <Fact>
     Public Sub Contrato_por_codigo_corto_no_hace_nada()
         Using f As principal = Abre(), d As New Dialogos("SUC01")
-            Tecla(f, ChrW(27))
+            Tecla(f, ChrW(Keys.Escape))
             Assert.Single(d.Mensajes)
             Assert.True(f.Enabled)
             Assert.Empty(Corridas())
@@ -89,7 +89,7 @@ Public Class PrincipalTests
         Contrato(7, "SUC01", JUAN)
         Contrato(255, "SUC02", MARIA)
         Using f As principal = Abre(), d As New Dialogos("suc02ff", "Yes", "")
-            Tecla(f, ChrW(27))
+            Tecla(f, ChrW(Keys.Escape))
             Assert.Equal({"contrato", "Este Contrato Pertencece a otra sucursal, desea importarlo?", "Su nuevo contrato es: SUC01-100"}, d.Mensajes)
             Assert.True(Espera(Function() Corridas().Length > 0))
             Assert.Equal({"pren_cont [kardex] [256]"}, Corridas())
@@ -99,7 +99,7 @@ Public Class PrincipalTests
     <Fact>
     Public Sub Contrato_de_otra_sucursal_que_no_existe_no_se_encuentra()
         Using f As principal = Abre(), d As New Dialogos("SUC02FF", "Yes", "", "")
-            Tecla(f, ChrW(27))
+            Tecla(f, ChrW(Keys.Escape))
             Assert.Equal({"contrato", "Este Contrato Pertencece a otra sucursal, desea importarlo?", "contrato no encontrato"}, d.Mensajes)
             Assert.True(f.Enabled)
             Assert.Empty(Corridas())
