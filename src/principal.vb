@@ -218,10 +218,7 @@ Public Class principal
     End Sub
 
     Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl1.SelectedIndexChanged
-        Dim pPESTANA As String = TabControl1.SelectedTab.Name
-
-
-        Select Case pPESTANA
+        Select Case TabControl1.SelectedTab.Name
             Case "tb_empenios"
                 n_empenios()
             Case "tb_refrendos"
@@ -399,8 +396,7 @@ Public Class principal
     Private Function importaContrato(sucursal As String, contrato As Integer) As Integer
         Dim RSLT As Object
         Using DB As New NpgsqlConnection(conexion.driver)
-            Dim pSQL As String = "select realiza_traspaso(@sucursal,@contrato)"
-            Using cmd As New NpgsqlCommand(pSQL, DB)
+            Using cmd As New NpgsqlCommand("select realiza_traspaso(@sucursal,@contrato)", DB)
 
                 cmd.Parameters.AddWithValue("@sucursal", sucursal)
                 cmd.Parameters.AddWithValue("@contrato", contrato)
@@ -459,8 +455,7 @@ Public Class principal
             SeleccionaCotitularToolStripMenuItem.Text = "Cotitular"
             BeneficiarioToolStripMenuItem.Text = "Beneficiario"
             TM_CAJA.Enabled = False
-            Dim current As Process = System.Diagnostics.Process.GetCurrentProcess()
-            AppActivate(current.Id)
+            AppActivate(Process.GetCurrentProcess().Id)
         End If
 
     End Sub
@@ -537,8 +532,7 @@ Public Class principal
 
 
         PP.StartInfo.FileName = "c:\dropbox\tandalana\SistemaPrendario.exe"
-        Dim argumentos As String = "NEW " & client
-        PP.StartInfo.Arguments = argumentos
+        PP.StartInfo.Arguments = "NEW " & client
 
         PP.Start()
         Me.Enabled = False
