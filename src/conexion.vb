@@ -42,12 +42,12 @@ Module conexion
     End Function
 
     Function lite_caja() As String
-        Dim lite As String
-        lite = GetSetting("Prendario", "keys", "home", "")
-        lite = My.Computer.FileSystem.CombinePath(lite, Environment.UserName.ToUpper)
-        lite = My.Computer.FileSystem.CombinePath(lite, "caja.s3db")
+        Dim ruta As String
+        ruta = GetSetting("Prendario", "keys", "home", "")
+        ruta = My.Computer.FileSystem.CombinePath(ruta, Environment.UserName.ToUpper)
+        ruta = My.Computer.FileSystem.CombinePath(ruta, "caja.s3db")
 
-        Return "Data Source=" & lite & ";"
+        Return "Data Source=" & ruta & ";"
     End Function
     Sub dotaBoveda(ByVal importe As Double, ByVal concepto As String)
         Using cn As New NpgsqlConnection(driver())
