@@ -46,8 +46,8 @@ Public Class Form1
 
     Private Sub creasqlite()
 
-        Dim app As String = GetSetting("prendario", "keys", "home")
-        Dim user As String = My.Computer.FileSystem.CombinePath(app, Environment.UserName.ToUpper)
+        Dim home As String = GetSetting("prendario", "keys", "home")
+        Dim user As String = My.Computer.FileSystem.CombinePath(home, Environment.UserName.ToUpper)
 
         If Not Directory.Exists(user) Then
             Directory.CreateDirectory(user)
